@@ -12,6 +12,25 @@ namespace IPLINKLib5
     public interface _DClientIPLink
     {
         /// <summary>
+        /// Properties, with the DispIds that AxIPLink carries; State is the link as a number.
+        /// </summary>
+        [DispId(1)]
+        string NetworkParam { get; set; }
+        [DispId(2)]
+        string AccessPath { get; set; }
+        [DispId(3)]
+        bool Update { get; set; }
+        [DispId(4)]
+        bool Online { get; set; }
+        [DispId(5)]
+        bool VisibleEx { get; set; }
+        [DispId(6)]
+        int ErrCode { get; set; }
+        [DispId(7)]
+        string ErrMessage { get; set; }
+        [DispId(8)]
+        double State { get; set; }
+        /// <summary>
         /// Hex and decimal DispIds are equivalent. For example, 0x10 is 16 and 0x13 is 19, the same
         /// ids used on IPLinkClass.
         /// </summary>

@@ -172,9 +172,9 @@ namespace AxFAENGINELib5
         /// Every callback is forwarded to this control, so it must be set before the engine
         /// delivers any event. A null parent makes each callback throw NullReferenceException.
         /// </summary>
-        private FaEngineControl parent;
+        private AxEng parent;
 
-        public AxEngEventMulticaster(FaEngineControl parent)
+        public AxEngEventMulticaster(AxEng parent)
         {
             this.parent = parent;
         }
