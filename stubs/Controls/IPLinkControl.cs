@@ -21,6 +21,8 @@ namespace StandIns
         /// </summary>
         public const int NotOnline = 1, UnknownTag = 2, Refused = 3, NothingCached = 4;
 
+        private const string NoLink = "Not online: no link to the tag server";
+
         private readonly ConnectionPoint events;
         private readonly Timer timer = new Timer { Interval = 500 };
         /// <summary>
@@ -272,7 +274,7 @@ namespace StandIns
         {
             if (!this.online || (this.link == null && !this.Connect()))
             {
-                return this.Fail(NotOnline, "Not online: no link to the tag server");
+                return this.Fail(NotOnline, NoLink);
             }
             return true;
         }
@@ -284,13 +286,17 @@ namespace StandIns
                 return this.cache.TryGetValue(tagPath, out value) || this.Fail(NothingCached, "No value of " + tagPath + " read by monitoring yet");
             }
             string refusal;
+            value = null;
+            if (this.link == null)
+            {
+                return this.Fail(NotOnline, NoLink);
+            }
             try
             {
                 refusal = this.link.Read(tagPath, out value);
             }
             catch (IOException ex)
             {
-                value = null;
                 this.Drop();
                 return this.Fail(NotOnline, ex.Message);
             }
@@ -300,6 +306,10 @@ namespace StandIns
         private bool Store(string tagPath, object value)
         {
             string refusal;
+            if (this.link == null)
+            {
+                return this.Fail(NotOnline, NoLink);
+            }
             try
             {
                 refusal = this.link.Write(tagPath, value);

@@ -32,6 +32,8 @@ namespace StandIns
         public int Start(int port)
         {
             this.listener = new TcpListener(IPAddress.Loopback, port);
+            // A server stopped and started again takes its port back at once.
+            this.listener.Server.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, true);
             this.listener.Start();
             new Thread(this.Accept) { IsBackground = true }.Start(this.listener);
             return ((IPEndPoint)this.listener.LocalEndpoint).Port;

@@ -1,0 +1,51 @@
+' The tests share the process-wide TAG_SERVER_PORT and the UI thread's message pump.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Module Harness
+
+    ''' <summary>
+    ''' A tag server on a free loopback port holding the given path=value lines; the controls dial it.
+    ''' </summary>
+    Function Server(ParamArray lines As String()) As TagServer
+        Dim started As New TagServer(lines.ToDictionary(Function(line) line.Split("="c)(0), Function(line) line.Substring(line.IndexOf("="c) + 1)))
+        Environment.SetEnvironmentVariable("TAG_SERVER_PORT", started.Start(0).ToString())
+        Return started
+    End Function
+
+    ''' <summary>
+    ''' Starts a server again on the port of the last one, as a user restarting it does.
+    ''' </summary>
+    Function Restart(ParamArray lines As String()) As TagServer
+        Dim started As New TagServer(lines.ToDictionary(Function(line) line.Split("="c)(0), Function(line) line.Substring(line.IndexOf("="c) + 1)))
+        started.Start(Integer.Parse(Environment.GetEnvironmentVariable("TAG_SERVER_PORT")))
+        Return started
+    End Function
+
+    ''' <summary>
+    ''' The T00..T31 tags, each holding its number times three.
+    ''' </summary>
+    Function Tags(first As Integer, last As Integer, Optional format As String = "00") As String()
+        Return Enumerable.Range(first, last - first + 1).Select(Function(i) "U01.F01.T" & i.ToString(format) & "=" & (i * 3)).ToArray()
+    End Function
+
+    ''' <summary>
+    ''' Pumps the UI thread until the condition holds.
+    ''' </summary>
+    Sub WaitFor(condition As Func(Of Boolean), what As String)
+        Dim watch = Stopwatch.StartNew()
+        While Not condition()
+            Assert.True(watch.Elapsed < TimeSpan.FromSeconds(30), "timed out waiting for " & what)
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+    End Sub
+
+    Function Box(form As Form, name As String) As String
+        Return form.Controls(name).Text
+    End Function
+
+    Sub Click(form As Form, name As String)
+        CType(form.Controls(name), Button).PerformClick()
+    End Sub
+
+End Module
