@@ -1,4 +1,5 @@
 using System.Collections.Generic;
+using System.Linq;
 using System.Windows.Forms;
 using AxIPLINKLib5;
 using StandIns;
@@ -48,6 +49,23 @@ public class AxIPLinkTests
             Assert.Equal(IPLinkControl.NothingCached, link.ErrCode);
             Assert.True(link.ReadVal("C", ref value, 1));
             Assert.Equal("text", value);
+
+            // The About box is modal: a timer on the same thread closes it once it is up.
+            string about = null;
+            Timer closer = new Timer { Interval = 100 };
+            closer.Tick += (sender, e) =>
+            {
+                Form shown = Application.OpenForms.Cast<Form>().FirstOrDefault(open => open != form);
+                if (shown != null)
+                {
+                    closer.Stop();
+                    about = shown.Text;
+                    shown.Close();
+                }
+            };
+            closer.Start();
+            link.AboutBox();
+            Assert.Equal("About IPLink", about);
         }
         server.Stop();
     }

@@ -17,9 +17,7 @@ static class Harness
     /// </summary>
     public static TagServer Server(params string[] lines)
     {
-        TagServer server = new TagServer(lines.ToDictionary(line => line.Split('=')[0], line => line.Substring(line.IndexOf('=') + 1)));
-        Environment.SetEnvironmentVariable("TAG_SERVER_PORT", server.Start(0).ToString());
-        return server;
+        return Serve(0, lines);
     }
 
     /// <summary>
@@ -27,8 +25,13 @@ static class Harness
     /// </summary>
     public static TagServer Restart(params string[] lines)
     {
+        return Serve(int.Parse(Environment.GetEnvironmentVariable("TAG_SERVER_PORT")), lines);
+    }
+
+    private static TagServer Serve(int port, string[] lines)
+    {
         TagServer server = new TagServer(lines.ToDictionary(line => line.Split('=')[0], line => line.Substring(line.IndexOf('=') + 1)));
-        server.Start(int.Parse(Environment.GetEnvironmentVariable("TAG_SERVER_PORT")));
+        Environment.SetEnvironmentVariable("TAG_SERVER_PORT", server.Start(port).ToString());
         return server;
     }
 

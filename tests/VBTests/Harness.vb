@@ -7,22 +7,24 @@ Module Harness
     ''' A tag server on a free loopback port holding the given path=value lines; the controls dial it.
     ''' </summary>
     Function Server(ParamArray lines As String()) As TagServer
-        Dim started As New TagServer(lines.ToDictionary(Function(line) line.Split("="c)(0), Function(line) line.Substring(line.IndexOf("="c) + 1)))
-        Environment.SetEnvironmentVariable("TAG_SERVER_PORT", started.Start(0).ToString())
-        Return started
+        Return Serve(0, lines)
     End Function
 
     ''' <summary>
     ''' Starts a server again on the port of the last one, as a user restarting it does.
     ''' </summary>
     Function Restart(ParamArray lines As String()) As TagServer
+        Return Serve(Integer.Parse(Environment.GetEnvironmentVariable("TAG_SERVER_PORT")), lines)
+    End Function
+
+    Private Function Serve(port As Integer, lines As String()) As TagServer
         Dim started As New TagServer(lines.ToDictionary(Function(line) line.Split("="c)(0), Function(line) line.Substring(line.IndexOf("="c) + 1)))
-        started.Start(Integer.Parse(Environment.GetEnvironmentVariable("TAG_SERVER_PORT")))
+        Environment.SetEnvironmentVariable("TAG_SERVER_PORT", started.Start(port).ToString())
         Return started
     End Function
 
     ''' <summary>
-    ''' The T00..T31 tags, each holding its number times three.
+    ''' The tags U01.F01.T<first>..T<last>, each holding its number times three.
     ''' </summary>
     Function Tags(first As Integer, last As Integer, Optional format As String = "00") As String()
         Return Enumerable.Range(first, last - first + 1).Select(Function(i) "U01.F01.T" & i.ToString(format) & "=" & (i * 3)).ToArray()
