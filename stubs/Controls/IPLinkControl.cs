@@ -285,25 +285,21 @@ namespace StandIns
             {
                 return this.cache.TryGetValue(tagPath, out value) || this.Fail(NothingCached, "No value of " + tagPath + " read by monitoring yet");
             }
-            string refusal;
-            value = null;
-            if (this.link == null)
-            {
-                return this.Fail(NotOnline, NoLink);
-            }
-            try
-            {
-                refusal = this.link.Read(tagPath, out value);
-            }
-            catch (IOException ex)
-            {
-                this.Drop();
-                return this.Fail(NotOnline, ex.Message);
-            }
-            return refusal == null || this.Fail(UnknownTag, refusal);
+            object read = null;
+            bool ok = this.Ask(link => link.Read(tagPath, out read), UnknownTag);
+            value = read;
+            return ok;
         }
 
         private bool Store(string tagPath, object value)
+        {
+            return this.Ask(link => link.Write(tagPath, value), Refused);
+        }
+
+        /// <summary>
+        /// One request on the link: a refusal fails with refusedCode, a lost link drops it.
+        /// </summary>
+        private bool Ask(Func<TagLink, string> call, int refusedCode)
         {
             string refusal;
             if (this.link == null)
@@ -312,14 +308,14 @@ namespace StandIns
             }
             try
             {
-                refusal = this.link.Write(tagPath, value);
+                refusal = call(this.link);
             }
             catch (IOException ex)
             {
                 this.Drop();
                 return this.Fail(NotOnline, ex.Message);
             }
-            return refusal == null || this.Fail(Refused, refusal);
+            return refusal == null || this.Fail(refusedCode, refusal);
         }
 
         private bool Connect()
