@@ -36,6 +36,10 @@ Public Class Form1
         Dim VBuffer(32) As Double
 
         For i = 0 To 31
+            If Not IsNumeric(txtVal(i).Text) Then
+                MsgBox("Fail to write. " & txtVal(i).Name & " is not a number.")
+                Exit Sub
+            End If
             VBuffer(i) = CDbl(txtVal(i).Text)
         Next
 

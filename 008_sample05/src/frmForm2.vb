@@ -18,7 +18,7 @@ Public Class frmForm2
 
             ' Adding 10 keeps the suffix at two digits for i 0 to 9, which the value handler
             ' depends on.
-            TagPath(i) = "U01.F01.T" & StrDup(2, "0"c) & Format(i + 10)
+            TagPath(i) = "U01.F01.T" & Format(i + 10)
             TagEnableWrite(i) = True
         Next
         AxIPLink1.AddTags(10, TagPath, TagEnableWrite, DetailCode)
@@ -29,7 +29,7 @@ Public Class frmForm2
     End Sub
 
     Private Sub AxIPLink1_ValueChanged(ByVal sender As System.Object, ByVal e As AxIPLINKLib5._DClientIPLinkEvents_ValueChangedEvent) Handles AxIPLink1.ValueChanged
-        ' Tag paths end in the two digits i+10, so "U01.F01.T0015" maps back to txtVal(5); endings
+        ' Tag paths end in the two digits i+10, so "U01.F01.T15" maps back to txtVal(5); endings
         ' outside 10 to 19 throw.
         txtVal(Integer.Parse(e.tagPath.Substring(e.tagPath.Length - 2)) - 10).Text = e.value
     End Sub

@@ -26,8 +26,8 @@ Module Harness
     ''' <summary>
     ''' The tags U01.F01.T<first>..T<last>, each holding its number times three.
     ''' </summary>
-    Function Tags(first As Integer, last As Integer, Optional format As String = "00") As String()
-        Return Enumerable.Range(first, last - first + 1).Select(Function(i) "U01.F01.T" & i.ToString(format) & "=" & (i * 3)).ToArray()
+    Function Tags(first As Integer, last As Integer) As String()
+        Return Enumerable.Range(first, last - first + 1).Select(Function(i) "U01.F01.T" & i.ToString("00") & "=" & (i * 3)).ToArray()
     End Function
 
     ''' <summary>
@@ -49,5 +49,25 @@ Module Harness
     Sub Click(form As Form, name As String)
         CType(form.Controls(name), Button).PerformClick()
     End Sub
+
+    ''' <summary>
+    ''' Clicks the button and tells whether it showed a message box. The box is modal: a timer on
+    ''' the same thread closes it once it is up.
+    ''' </summary>
+    Function ClickShowsMessage(form As Form, name As String) As Boolean
+        Dim shown As Form = Nothing
+        Using closer As New Timer() With {.Interval = 100}
+            AddHandler closer.Tick, Sub()
+                                        shown = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(open) open IsNot form)
+                                        If shown IsNot Nothing Then
+                                            closer.Stop()
+                                            shown.Close()
+                                        End If
+                                    End Sub
+            closer.Start()
+            Click(form, name)
+        End Using
+        Return shown IsNot Nothing
+    End Function
 
 End Module

@@ -73,6 +73,8 @@ Public Class Sample04Tests
         Dim started = Server("U01.F01.T01=" & String.Join(",", Enumerable.Range(1, 32)))
         Using form As New Sample04.Form1()
             form.Show()
+            ' The boxes still hold their placeholder: Write says so and writes nothing.
+            Assert.True(ClickShowsMessage(form, "btnWrite"))
             Click(form, "btnRead")
             Assert.Equal("32", Box(form, "txtValue31"))
             For i = 0 To 31
@@ -99,19 +101,7 @@ Public Class Sample04Tests
             For i = 0 To 31
                 form.Controls("txtValue" & i).Text = "1"
             Next
-            ' The message box is modal: a timer on the same thread closes it once it is up.
-            Dim shown As Form = Nothing
-            Dim closer As New Timer() With {.Interval = 100}
-            AddHandler closer.Tick, Sub()
-                                        shown = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(open) open IsNot form)
-                                        If shown IsNot Nothing Then
-                                            closer.Stop()
-                                            shown.Close()
-                                        End If
-                                    End Sub
-            closer.Start()
-            Click(form, "btnWrite")
-            Assert.NotNull(shown)
+            Assert.True(ClickShowsMessage(form, "btnWrite"))
             Dim engine = CType(form.Controls("AxEng1"), AxFAENGINELib5.AxEng)
             Assert.Equal("unknown tag U01.F01.T01", engine.ErrMessage)
         End Using
@@ -124,7 +114,7 @@ Public Class Sample05Tests
 
     <Fact>
     Public Sub EachFormMonitorsItsTenTags()
-        Dim started = Server(Tags(0, 9).Concat(Tags(10, 19, "0000")).Concat(Tags(20, 29)).ToArray())
+        Dim started = Server(Tags(0, 9).Concat(Tags(10, 19)).Concat(Tags(20, 29)).ToArray())
         Using main As New sample05.frmFormMain()
             main.Show()
             Click(main, "btnForm1")
