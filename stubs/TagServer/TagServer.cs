@@ -64,9 +64,13 @@ namespace StandIns
             Console.WriteLine(path + "=" + value);
         }
 
-        public static Dictionary<string, string> Load(string file)
+        /// <summary>
+        /// The tags in path=value lines, as a data file or standard input gives them; a line without
+        /// '=' or starting with '#' holds none.
+        /// </summary>
+        public static Dictionary<string, string> Parse(IEnumerable<string> lines)
         {
-            return File.ReadAllLines(file).Where(line => line.Contains("=") && !line.StartsWith("#"))
+            return lines.Where(line => line.Contains("=") && !line.StartsWith("#"))
                 .ToDictionary(line => line.Substring(0, line.IndexOf('=')).Trim(), line => line.Substring(line.IndexOf('=') + 1).Trim());
         }
 
@@ -151,15 +155,15 @@ namespace StandIns
                 Console.Error.WriteLine("usage: TagServer.exe data-file [port]");
                 return 2;
             }
-            TagServer server = new TagServer(Load(args[0]));
+            TagServer server = new TagServer(Parse(File.ReadAllLines(args[0])));
             int port = server.Start(int.Parse(args.Length > 1 ? args[1] : Environment.GetEnvironmentVariable("TAG_SERVER_PORT") ?? "15100"));
             Console.WriteLine("tag server on 127.0.0.1:" + port + ", " + server.tags.Count + " tags from " + args[0]);
             string line;
             while ((line = Console.ReadLine()) != null)
             {
-                if (line.Contains("="))
+                foreach (KeyValuePair<string, string> tag in Parse(new[] { line }))
                 {
-                    server.Set(line.Substring(0, line.IndexOf('=')).Trim(), line.Substring(line.IndexOf('=') + 1).Trim());
+                    server.Set(tag.Key, tag.Value);
                 }
             }
             Thread.Sleep(Timeout.Infinite);

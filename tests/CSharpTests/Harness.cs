@@ -1,7 +1,6 @@
 using System;
 using System.ComponentModel;
 using System.Diagnostics;
-using System.Linq;
 using System.Threading;
 using System.Windows.Forms;
 using StandIns;
@@ -30,7 +29,7 @@ static class Harness
 
     private static TagServer Serve(int port, string[] lines)
     {
-        TagServer server = new TagServer(lines.ToDictionary(line => line.Split('=')[0], line => line.Substring(line.IndexOf('=') + 1)));
+        TagServer server = new TagServer(TagServer.Parse(lines));
         Environment.SetEnvironmentVariable("TAG_SERVER_PORT", server.Start(port).ToString());
         return server;
     }

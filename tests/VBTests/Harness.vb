@@ -18,7 +18,7 @@ Module Harness
     End Function
 
     Private Function Serve(port As Integer, lines As String()) As TagServer
-        Dim started As New TagServer(lines.ToDictionary(Function(line) line.Split("="c)(0), Function(line) line.Substring(line.IndexOf("="c) + 1)))
+        Dim started As New TagServer(TagServer.Parse(lines))
         Environment.SetEnvironmentVariable("TAG_SERVER_PORT", started.Start(port).ToString())
         Return started
     End Function
