@@ -31,81 +31,70 @@ public sealed class _DFAEngineEvents_SinkHelper : _DFAEngineEvents
 	/// Each callback forwards to its handler only when one is set; the other ten callbacks on the
 	/// same sink fire too and are dropped here.
 	/// </summary>
-	public void EndAccessTimeLog(System.String a)
+	public void EndAccessTimeLog(System.String fileName)
 	{
 		if (m_EndAccessTimeLogDelegate != null)
-			m_EndAccessTimeLogDelegate(a);
-		return;
+			m_EndAccessTimeLogDelegate(fileName);
 	}
 
-	public void ValueChanged(System.String a, System.Object  b)
+	public void ValueChanged(System.String tagPath, System.Object value)
 	{
 		if (m_ValueChangedDelegate != null)
-			m_ValueChangedDelegate(a, b);
-		return;
+			m_ValueChangedDelegate(tagPath, value);
 	}
 
-	public void ErrorOccured(System.Int32 a, System.String b)
+	public void ErrorOccured(System.Int32 code, System.String message)
 	{
 		if (m_ErrorOccuredDelegate != null)
-			m_ErrorOccuredDelegate(a, b);
-		return;
+			m_ErrorOccuredDelegate(code, message);
 	}
 
-	public void ValueStateChanged(System.String a, System.Object b, System.Boolean c)
+	public void ValueStateChanged(System.String tagPath, System.Object value, System.Boolean state)
 	{
 		if (m_ValueStateChangedDelegate != null)
-			m_ValueStateChangedDelegate(a, b, c);
-		return;
+			m_ValueStateChangedDelegate(tagPath, value, state);
 	}
 
-	public void ValueOverLimit(System.String a, System.Object b, System.Int32 c)
+	public void ValueOverLimit(System.String tagPath, System.Object value, System.Int32 area)
 	{
 		if (m_ValueOverLimitDelegate != null)
-			m_ValueOverLimitDelegate(a, b, c);
-		return;
+			m_ValueOverLimitDelegate(tagPath, value, area);
 	}
 
-	public void ValueRapidChanged(System.String a, System.Object b)
+	public void ValueRapidChanged(System.String tagPath, System.Object value)
 	{
 		if (m_ValueRapidChangedDelegate != null)
-			m_ValueRapidChangedDelegate(a, b);
-		return;
+			m_ValueRapidChangedDelegate(tagPath, value);
 	}
 
-	public void ValueInitialize(System.String a, System.Object  b)
+	public void ValueInitialize(System.String tagPath, System.Object value)
 	{
 		if (m_ValueInitializeDelegate != null)
-			m_ValueInitializeDelegate(a, b);
-		return;
+			m_ValueInitializeDelegate(tagPath, value);
 	}
 
-	public void ValueRefresh(System.String a, System.Boolean b)
+	public void ValueRefresh(System.String folderPath, System.Boolean result)
 	{
 		if (m_ValueRefreshDelegate != null)
-			m_ValueRefreshDelegate(a, b);
-		return;
+			m_ValueRefreshDelegate(folderPath, result);
 	}
 
-	public void ValueBitOn(System.String a, System.Object b)
+	public void ValueBitOn(System.String tagPath, System.Object value)
 	{
 		if (m_ValueBitOnDelegate != null)
-			m_ValueBitOnDelegate(a, b);
-		return;
+			m_ValueBitOnDelegate(tagPath, value);
 	}
 
-	public void ValueBitOff(System.String a, System.Object b)
+	public void ValueBitOff(System.String tagPath, System.Object value)
 	{
 		if (m_ValueBitOffDelegate != null)
-			m_ValueBitOffDelegate(a, b);
-		return;
+			m_ValueBitOffDelegate(tagPath, value);
 	}
 
-	public void StateChanged(System.String a, System.Boolean b)
+	public void StateChanged(System.String unitName, System.Boolean state)
 	{
 		if (m_StateChangedDelegate != null)
-			m_StateChangedDelegate(a, b);
-		return;
+			m_StateChangedDelegate(unitName, state);
 	}
 
 

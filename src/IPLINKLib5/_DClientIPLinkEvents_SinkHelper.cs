@@ -35,43 +35,43 @@ namespace IPLINKLib5
         /// Each callback forwards to its own delegate only when one is set. Sinks registered for
         /// other events receive the same calls from the server and silently ignore them.
         /// </summary>
-        public void ValueChanged(string a, object b)
+        public void ValueChanged(string tagPath, object value)
         {
             if (this.m_ValueChangedDelegate != null)
             {
-                this.m_ValueChangedDelegate(a, b);
+                this.m_ValueChangedDelegate(tagPath, value);
             }
         }
 
-        public void ValueBitOff(string a, object b)
+        public void ValueBitOff(string tagPath, object value)
         {
             if (this.m_ValueBitOffDelegate != null)
             {
-                this.m_ValueBitOffDelegate(a, b);
+                this.m_ValueBitOffDelegate(tagPath, value);
             }
         }
 
-        public void ValueBitOn(string a, object b)
+        public void ValueBitOn(string tagPath, object value)
         {
             if (this.m_ValueBitOnDelegate != null)
             {
-                this.m_ValueBitOnDelegate(a, b);
+                this.m_ValueBitOnDelegate(tagPath, value);
             }
         }
 
-        public void StateChanged(bool a)
+        public void StateChanged(bool state)
         {
             if (this.m_StateChangedDelegate != null)
             {
-                this.m_StateChangedDelegate(a);
+                this.m_StateChangedDelegate(state);
             }
         }
 
-        public void ValueStateChanged(string a, object b, bool c)
+        public void ValueStateChanged(string tagPath, object value, bool state)
         {
             if (this.m_ValueStateChangedDelegate != null)
             {
-                this.m_ValueStateChangedDelegate(a, b, c);
+                this.m_ValueStateChangedDelegate(tagPath, value, state);
             }
         }
     }
