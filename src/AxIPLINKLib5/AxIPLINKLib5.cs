@@ -381,8 +381,7 @@ namespace AxIPLINKLib5
             {
                 throw new AxHost.InvalidActiveXStateException("DelTag", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-                bool retVal = this.ocx.DelTag(tagPath);
-                return retVal;
+            return this.ocx.DelTag(tagPath);
         }
 
         /// <summary>
@@ -395,8 +394,7 @@ namespace AxIPLINKLib5
             {
                 throw new AxHost.InvalidActiveXStateException("WriteVal", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-                bool retVal = this.ocx.WriteVal(tagPath, value);
-                return retVal;
+            return this.ocx.WriteVal(tagPath, value);
         }
 
         /// <summary>
@@ -409,8 +407,7 @@ namespace AxIPLINKLib5
             {
                 throw new AxHost.InvalidActiveXStateException("AddTag", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-                bool retVal = this.ocx.AddTag(tagPath, active);
-                return retVal;
+            return this.ocx.AddTag(tagPath, active);
         }
 
         /// <summary>
@@ -423,8 +420,7 @@ namespace AxIPLINKLib5
             {
                 throw new AxHost.InvalidActiveXStateException("ActiveTag", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-                bool retVal = this.ocx.ActiveTag(tagPath, active);
-                return retVal;
+            return this.ocx.ActiveTag(tagPath, active);
         }
 
         /// <summary>
@@ -438,8 +434,7 @@ namespace AxIPLINKLib5
             {
                 throw new AxHost.InvalidActiveXStateException("AddTags", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-                bool retVal = this.ocx.AddTags(count, tagPaths, actives, ref results);
-                return retVal;
+            return this.ocx.AddTags(count, tagPaths, actives, ref results);
         }
 
         /// <summary>
@@ -452,8 +447,7 @@ namespace AxIPLINKLib5
             {
                 throw new AxHost.InvalidActiveXStateException("DelTags", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-                bool retVal = this.ocx.DelTags(count, tagPaths);
-                return retVal;
+            return this.ocx.DelTags(count, tagPaths);
         }
 
         /// <summary>
@@ -466,8 +460,7 @@ namespace AxIPLINKLib5
             {
                 throw new AxHost.InvalidActiveXStateException("WriteVals", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-                bool retVal = this.ocx.WriteVals(count, tagPaths, values, ref results);
-                return retVal;
+            return this.ocx.WriteVals(count, tagPaths, values, ref results);
         }
 
         /// <summary>
@@ -479,8 +472,7 @@ namespace AxIPLINKLib5
             {
                 throw new AxHost.InvalidActiveXStateException("ActiveTags", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-                bool retVal = this.ocx.ActiveTags(count, tagPaths, actives, ref results);
-                return retVal;
+            return this.ocx.ActiveTags(count, tagPaths, actives, ref results);
         }
 
         /// <summary>
@@ -493,8 +485,7 @@ namespace AxIPLINKLib5
             {
                 throw new AxHost.InvalidActiveXStateException("ReadVal", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-                bool retVal = this.ocx.ReadVal(tagPath, ref value, dataSource);
-                return retVal;
+            return this.ocx.ReadVal(tagPath, ref value, dataSource);
         }
 
         /// <summary>
@@ -507,8 +498,7 @@ namespace AxIPLINKLib5
             {
                 throw new AxHost.InvalidActiveXStateException("ReadVals", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-                bool retVal = this.ocx.ReadVals(count, tagPaths, ref values, ref results, dataSource);
-                return retVal;
+            return this.ocx.ReadVals(count, tagPaths, ref values, ref results, dataSource);
         }
 
         public virtual void ClearAll()

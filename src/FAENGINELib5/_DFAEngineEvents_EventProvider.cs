@@ -737,7 +737,7 @@ internal sealed partial class _DFAEngineEvents_EventProvider : _DFAEngineEvents_
     public void Dispose()
     {
         Finalize();
-        GC.SuppressFinalize((System.IDisposable)this);
+        GC.SuppressFinalize(this);
     }
 }
 

@@ -14,7 +14,7 @@ Public Class frmForm3
         Dim clientUpdate(10) As Boolean
         For i As Integer = 0 To 9
             ' Relies on the designer names txtValue0 to txtValue9.
-            txtVal(i) = Me.Controls("txtValue" & CInt(i))
+            txtVal(i) = Me.Controls("txtValue" & i)
             ' For example, i = 3 gives U01.F01.T23.
             path(i) = "U01.F01.T" & Format(i + 20, "00")
             clientUpdate(i) = True

@@ -80,7 +80,7 @@ namespace sample08
             if (e.state == true)
             {
                 // A failed read leaves the box's previous text unchanged.
-                vTextBox[lngIndex].Text = ((object)e.value).ToString();
+                vTextBox[lngIndex].Text = e.value.ToString();
             }
         }
     }
