@@ -30,9 +30,9 @@ internal sealed partial class _DFAEngineEvents_EventProvider : _DFAEngineEvents_
 	private void Init()
 	{
 		System.Runtime.InteropServices.ComTypes.IConnectionPoint tmp = null;
-		// Interface identifier of the event interface, kept as raw bytes; it must match the
-		// identifier the component publishes or the lookup fails.
-		System.Guid g = new Guid(new byte[] { 101, 40, 233, 56, 41, 121, 114, 69, 133, 60, 38, 133, 138, 230, 61, 179 });
+		// Interface identifier of the event interface; it must match the identifier the
+		// component publishes or the lookup fails.
+		System.Guid g = typeof(_DFAEngineEvents).GUID;
 		m_ConnectionPointContainer.FindConnectionPoint(ref g, out tmp);
 		m_ConnectionPoint = tmp;
 		m_aEventSinkHelpers = new System.Collections.ArrayList();

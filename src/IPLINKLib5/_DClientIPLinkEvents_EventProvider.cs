@@ -279,7 +279,7 @@ namespace IPLINKLib5
             System.Runtime.InteropServices.ComTypes.IConnectionPoint ppCP = null;
             // The interface id passed to FindConnectionPoint selects which outgoing interface the
             // container returns a connection point for.
-            Guid riid = new Guid(new byte[] { 0x63, 0xc3, 0x54, 0xee, 9, 0xad, 6, 0x40, 0x86, 0x12, 0xa8, 0xa5, 0x36, 70, 0x6b, 0xa5 });
+            Guid riid = typeof(_DClientIPLinkEvents).GUID;
             this.m_ConnectionPointContainer.FindConnectionPoint(ref riid, out ppCP);
             this.m_ConnectionPoint = ppCP;
             this.m_aEventSinkHelpers = new ArrayList();
